@@ -1,0 +1,15 @@
+Option Explicit On
+
+Module mHomePage
+    Private Const m_strHomePageUrl As String = "http://homepage.example/AmazonBCVSearch/"
+    ''' <summary>
+    ''' Opens the page through the shell. A failure is shown to the user, not thrown.
+    ''' </summary>
+    Public Sub BrowseHomepage()
+        StartProcessByFile(m_strHomePageUrl)
+    End Sub
+    Public Function GetHomePageLocationUrl() As String
+        Dim strLocaltionUrl As String = m_strHomePageUrl
+        Return strLocaltionUrl
+    End Function
+End Module

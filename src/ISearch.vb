@@ -10,4 +10,5 @@ Public Interface ISearch
     Function Info() As String
     Function TotalPages() As Integer
     Function ReceivedPages() As Integer
+    ReadOnly Property enumStatus As SearchStatus
 End Interface

@@ -106,7 +106,7 @@ Public Class asSubListView : Inherits asListView
             ReDim m_arrMenuString(0)
         End If
 
-        mMenuDrop.MenuDrop(AddressOf MenuItemClick, lstString, System.Windows.Forms.Cursor.Position)
+        mMenuDrop.MenuDrop(New EventHandler(AddressOf MenuItemClick), lstString, System.Windows.Forms.Cursor.Position)
 
     End Sub
 

@@ -163,7 +163,7 @@ Public Class clsFilter1
 
         If m_blnHasSimilarProduct And oItem.osims.Count = 0 Then GoTo NotMatch
 
-        If m_blnItemCheck And (Not oItem.ItemCheck(m_intViewIndex)) Then GoTo NotMatch
+        If m_blnItemCheck And (Not oItem.blnChecked(m_intViewIndex)) Then GoTo NotMatch
 
         Dim TitleCheck1 As Boolean
         Dim TitleCheck2 As Boolean

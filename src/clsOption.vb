@@ -443,6 +443,25 @@ ErrorHandle:
         Return strValue
     End Function
 
+    ''' <summary>
+    ''' Reads "X,Y,Width,Height" back into the form and ptWindow/szWindow. An empty value keeps the
+    ''' form's own place and size; malformed text returns -1.
+    ''' </summary>
+    Public Function setWindowLocation(ByVal strValue As String) As Integer
+        If Len(strValue) > 0 Then
+            Dim strAry() As String = Split(strValue, ",")
+            If UBound(strAry) <> 3 Then Return -1
+            For Each strNum As String In strAry
+                If Not IsNumeric(strNum) Then Return -1
+            Next
+            gfrmMain.Location = New Point(CInt(strAry(0)), CInt(strAry(1)))
+            gfrmMain.Size = New Size(CInt(strAry(2)), CInt(strAry(3)))
+        End If
+        ptWindow = gfrmMain.Location
+        szWindow = gfrmMain.Size
+        Return 0
+    End Function
+
     '検索先
     Public Function setAmazonLocale(ByVal strKey As String, ByVal strValue As String) As Integer
         Select Case strValue

@@ -235,7 +235,7 @@ Public Class clsReviews
 		Pause()
 	End Sub
 
-	Public ReadOnly Property enumStatus() As SearchStatus
+	Public ReadOnly Property enumStatus() As SearchStatus Implements ISearch.enumStatus
 		Get
 			Return m_enumStatus
 		End Get

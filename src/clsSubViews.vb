@@ -7,6 +7,8 @@ Option Strict On
 ''' </summary>
 Public Class clsSubViews
 
+   ' Book and Video have the most sub-lists, gintMaxSubListCnt.
+   Private Const cintMaxSubView As Integer = gintMaxSubListCnt
    Private m_tabSubList As TabControl
    Private m_intTabPageCnt As Integer = 0
    Private WithEvents m_oSubLists As clsSubLists

@@ -255,7 +255,7 @@ Public Class clsViewList
     Dim oItem As clsItem
     For Each lvwi In m_LV.Items
       oItem = CType(lvwi.Tag, clsTagItemListViewItem).oItem
-      If oItem.item(m_intViewIndex) <> oItem.blnCheckedTmp(m_intViewIndex) Then Return True
+      If oItem.blnChecked(m_intViewIndex) <> oItem.blnCheckedTmp(m_intViewIndex) Then Return True
     Next
     Return False
   End Function

@@ -17,6 +17,13 @@ ErrHndl:
         Return Color.Black
     End Function
 
+    ''' <summary>
+    ''' The colours the Fold Column Color menu offers, by Color property name; Blue is the default.
+    ''' </summary>
+    Public Function GetColorArray() As String()
+        Return New String() {"Black", "Blue", "Red", "Green", "Purple", "Maroon", "Navy", "Olive", "Teal", "Gray"}
+    End Function
+
     Public Sub FoldColumn1()
         cview.FoldColumn(ColumnFoldStatus.stFold1)
     End Sub

@@ -74,10 +74,12 @@ Module mSearchAmazon
         If view.si Is Nothing Then
             blnResume = False
         Else
+            ' With no new parameters the existing item type is reused, so the type comparison
+            ' below sees no change; new parameters bring their own item type.
             If sp Is Nothing Then
-                ' With no new parameters the existing item type is reused, so the type comparison
-                ' below sees no change.
                 enumItemType = view.si.enumItemType
+            Else
+                enumItemType = sp.enumItemType
             End If
 
             ' A changed item type starts a new search; the user is asked before clearing only if
@@ -90,15 +92,15 @@ Module mSearchAmazon
                 ' The same button toggles the search: a running search pauses, a paused one
                 ' resumes, and a finished one restarts.
                 Select Case view.si.enumStatus
-                    Case clsSearchInfo.SearchStatus.Done
+                    Case SearchStatus.Done
                         blnResume = False
                         If view.si.intReceivedPages > 0 Then
                             blnResetDisplay = True
                         End If
-                    Case clsSearchInfo.SearchStatus.inSearch
+                    Case SearchStatus.inSearch
                         view.si.Pause()
                         Exit Sub
-                    Case clsSearchInfo.SearchStatus.atPause
+                    Case SearchStatus.atPause
                         blnResume = True
                 End Select
             End If
@@ -152,14 +154,14 @@ Module mSearchAmazon
         ' A finished review search is not rerun, and a running one is paused rather than
         ' restarted.
         Select Case rcv.enumStatus
-            Case clsSearchInfo.SearchStatus.Done
+            Case SearchStatus.Done
                 DebMsg("AmazonReviewSearch : oReviews.enumStatus is Done")
 
                 Exit Sub
-            Case clsSearchInfo.SearchStatus.inSearch
+            Case SearchStatus.inSearch
                 rcv.Pause()
                 Exit Sub
-            Case clsSearchInfo.SearchStatus.atPause
+            Case SearchStatus.atPause
                 ' A paused review search gets a fresh request, built from the item's locale and
                 ' ASIN, before it restarts.
                 sp = New clsSearchParamReview _

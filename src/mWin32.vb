@@ -50,10 +50,10 @@ ErrHndl:
     ' 指定されたセクションに含まれている文字列を、INI ファイルに挿入します.
 
     Private Declare Function WritePrivateProfileSection Lib "kernel32" _
-        Alias "WritePrivateProfileSectionA" _
-        (ByVal lpAppName As String, _
-           ByVal lpString As String, _
-           ByVal lpFileName As String) As Integer
+        Alias "WritePrivateProfileSectionW" _
+        (<MarshalAs(UnmanagedType.LPWStr)> ByVal lpAppName As String, _
+           <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, _
+           <MarshalAs(UnmanagedType.LPWStr)> ByVal lpFileName As String) As Integer
 
     ''' <summary>
     ''' lpString replaces the whole section. The result is 0 on failure, including after a shown
@@ -77,11 +77,11 @@ ErrHndl:
     '-------------------------------------------------------------------------------
 
     Private Declare Function WritePrivateProfileString Lib "kernel32" _
-        Alias "WritePrivateProfileStringA" _
-        (ByVal lpAppName As String, _
-           ByVal lpKeyName As String, _
-           ByVal lpString As String, _
-           ByVal lpFileName As String) As Integer
+        Alias "WritePrivateProfileStringW" _
+        (<MarshalAs(UnmanagedType.LPWStr)> ByVal lpAppName As String, _
+           <MarshalAs(UnmanagedType.LPWStr)> ByVal lpKeyName As String, _
+           <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, _
+           <MarshalAs(UnmanagedType.LPWStr)> ByVal lpFileName As String) As Integer
 
     ''' <summary>
     ''' The result is 0 on failure, including after a shown error.

@@ -143,7 +143,7 @@ Public Class clsSubViews
    ''' </summary>
    Private Function GetSubView(ByVal intTabIndex As Integer) As clsSubView
       Dim visibleCount As Integer = 0
-      For i As Integer = 0 To 6
+      For i As Integer = 0 To m_oSubLists.Count - 1
          If m_oSubLists.Item(i).blnVisible Then visibleCount += 1
          If visibleCount > intTabIndex Then Return m_arrSubView(i)
       Next

@@ -132,6 +132,25 @@ Public Class FormFixture
         WaitSearch()
     End Sub
 
+    ''' <summary>Searches list n with Pause Mode off, so every page comes in.</summary>
+    Public Shared Sub SearchAll(ByVal n As Integer, ByVal cmd As Button, ByVal setup As Action)
+        UseList(n)
+        Run(Sub()
+                For Each cmdClear As Button In {gfrmMain.cmdClearBookSearch, gfrmMain.cmdClearCDSearch, gfrmMain.cmdClearVideoSearch}
+                    Press(cmdClear)
+                Next
+                gfrmMain.chkPauseMode1.Checked = False
+                setup()
+            End Sub)
+        Search(cmd)
+        Run(Sub() gfrmMain.chkPauseMode1.Checked = True)
+    End Sub
+
+    ''' <summary>Rows in the list in front.</summary>
+    Public Shared Function Rows() As Integer
+        Return Run(Function() clview.LV.Items.Count)
+    End Function
+
     Public Shared Sub WaitSearch()
         For i As Integer = 1 To 600
             If Run(Function() clview.si IsNot Nothing AndAlso clview.si.enumStatus <> SearchStatus.inSearch) Then Exit Sub

@@ -146,6 +146,22 @@ Public Class FormFixture
         Run(Sub() gfrmMain.chkPauseMode1.Checked = True)
     End Sub
 
+    ''' <summary>The pop-up menu on screen, found among the strips that Mono's ToolStripManager keeps.</summary>
+    Public Shared Function OpenMenu() As ToolStripDropDown
+        Dim strips As List(Of WeakReference) = GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Return (From w In strips.ToArray() Let s = TryCast(w.Target, ContextMenuStrip) Where s IsNot Nothing AndAlso s.Visible Select s).Last()
+    End Function
+
+    ''' <summary>Drops text on a control as a drag from another control would.</summary>
+    Public Shared Sub Drop(ByVal ctl As Control, ByVal strText As String)
+        Dim data As New DataObject(DataFormats.Text, strText)
+        Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        For Each strMethod As String In {"OnDragEnter", "OnDragDrop"}
+            ctl.GetType().GetMethod(strMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+        Next
+        Assert.Equal(DragDropEffects.Copy, e.Effect)
+    End Sub
+
     ''' <summary>Rows in the list in front.</summary>
     Public Shared Function Rows() As Integer
         Return Run(Function() clview.LV.Items.Count)
@@ -165,7 +181,7 @@ Public Class FormFixture
     End Function
 
     Public Shared Function Strip() As String
-        Return Run(Function() String.Join(" ", From item As ToolStripItem In gfrmMain.Controls.OfType(Of StatusStrip)().First(Function(s) s.Visible).Items Select item.Text.Trim()))
+        Return Run(Function() String.Join(" ", From item As ToolStripItem In gfrmMain.Controls.OfType(Of StatusStrip)().First(Function(s) s.Visible).Items Where item.Text.Trim() <> "" Select item.Text.Trim()))
     End Function
 End Class
 

@@ -289,7 +289,8 @@ Public Class clsItem
                 strTwo = GetValue_main("LowestCollectiblePrice", False)
                 '両方ない
                 If Len(strOne) = 0 And Len(strTwo) = 0 Then Return ""
-                If Cint2(strOne) < Cint2(strTwo) Then
+                ' A missing price never wins the comparison.
+                If Len(strTwo) = 0 Or (Len(strOne) > 0 And Cint2(strOne) < Cint2(strTwo)) Then
                     Return GetValue_main("LowestUsedPrice")
                 Else
                     Return GetValue_main("LowestCollectiblePrice")

@@ -637,7 +637,8 @@ ErrorHandle:
                 gfrmMain.optBook.Checked = True
             Case "ForeignBooks"
                 enumJPBookSearchIndex = SearchIndex.ForeignBooks
-                gfrmMain.optForeignBook.Checked = True
+                ' Only JP offers Foreign Book; on the other sites Book stays ticked.
+                If GetLocale().strValue = "JP" Then gfrmMain.optForeignBook.Checked = True
             Case Else
                 DebMsg(Me, "setJPBookSearchIndex : strValue=" & strValue & " は不正。")
                 Return -1

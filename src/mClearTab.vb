@@ -15,7 +15,7 @@ Module mClearTab
          ' Matching is on the exact runtime type name, so derived control types not listed here
          ' are left alone.
          Select Case TypeName(ctr)
-            Case "asComboBox", "asComboBoxEx"
+            Case "asComboBox", "asComboBoxEx", "asComboBoxSortOrder"
                Dim xcb As asComboBox = DirectCast(ctr, asComboBox)
                Select Case CStr(ctr.Tag)
                   Case "SortOrder"

@@ -23,7 +23,8 @@ Public Class FormFixture
         m_servers.Add(StartServer(strServer, "18091", Environment.GetEnvironmentVariable("ABCVS_SECRET_KEY")))
         m_servers.Add(StartServer(strServer, "18092", "another-key"))
         WebRequest.DefaultWebProxy = proxyGood
-        File.WriteAllText(strIniFile, "[AmazonBCVSearch]" & vbCrLf & "WindowLocation=30,40,850,640" & vbCrLf & "AmazonLocale=US" & vbCrLf)
+        File.WriteAllText(strIniFile, "[AmazonBCVSearch]" & vbCrLf & "WindowLocation=30,40,850,640" & vbCrLf & "AmazonLocale=US" & vbCrLf & "BookInput=BrowseNode" & vbCrLf &
+                          "[RecentInput]" & vbCrLf & "BookPublisher01=新潮社" & vbCrLf & "BookPublisher02=講談社" & vbCrLf)
         Dim started As New ManualResetEvent(False)
         Dim ui As New Thread(Sub()
                                  m_frm = AmazonSearchNet.My.MyProject.Forms.frmAmazonSearch

@@ -15,6 +15,8 @@ Public Class StartTests
                             Assert.Equal(New Size(850, 640), frm.Size)
                             Assert.True(frm.USToolStripMenuItem.Checked)
                             Assert.False(frm.optForeignBook.Enabled)
+                            Assert.True(frm.Controls.Find("cboBookBrowseNode", True)(0).Visible)
+                            Assert.Equal({"新潮社", "講談社"}, (From o In frm.cboBookPublisher.Items Select strText = o.ToString()).ToArray())
                             frm.Location = New Point(70, 80)
                             Terminate()
                         End Sub)

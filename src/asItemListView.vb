@@ -7,6 +7,7 @@ Public Class asItemListView : Inherits asListView
     Private m_oFoldManager As clsFoldColumnManager
     Private WithEvents m_oColumnInfo As clsColumnInfo
     Private m_intViewIndex As Integer
+    Private m_blnKeepSort As Boolean
     Private m_oeventm As New clsMouseEventManager(Of clsTagItemListViewItem)(Me, AddressOf mMenuItemList.MenuItemList)
 
     Public Sub New()
@@ -15,17 +16,18 @@ Public Class asItemListView : Inherits asListView
 
     Public Overrides Sub Init(ByVal oColumnInfo As clsColumnInfo, ByVal strCountry As String, ByVal enumItemCode As ItemCode)
         MyBase.Init(oColumnInfo, strCountry, enumItemCode)
+        m_blnKeepSort = False
         m_oColumnInfo = oColumnInfo
         m_oFoldManager.Init(oColumnInfo)
         m_oeventm.Init()
     End Sub
 
     ''' <summary>
-    ''' True also puts the sort back to column 0 ascending, the order the rows arrived in.
+    ''' True resets the add order: the rows added again go in at their place in the chosen sort.
     ''' </summary>
     Public Sub ClearItems(ByVal blnResetSort As Boolean)
         Items.Clear()
-        If blnResetSort Then m_oSortManager.Reset()
+        m_blnKeepSort = blnResetSort And Not IsNormalSort()
     End Sub
 
     Public Function IsNormalSort() As Boolean
@@ -45,7 +47,13 @@ Public Class asItemListView : Inherits asListView
         For i As Integer = 0 To lvi.SubItems.Count - 1
             lvi.SubItems(i).ForeColor = m_oFoldManager.GetColumnColor(i)
         Next
-        Items.Add(lvi)
+        Dim intIndex As Integer = Items.Count
+        If m_blnKeepSort Then
+            While intIndex > 0 AndAlso m_oSortManager.Compare(Items(intIndex - 1), lvi) > 0
+                intIndex -= 1
+            End While
+        End If
+        Items.Insert(intIndex, lvi)
     End Sub
 
     ''' <summary>

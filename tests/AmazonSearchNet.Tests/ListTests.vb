@@ -32,6 +32,7 @@ Public Class ListTests
 
         FormFixture.Search(gfrmMain.cmdBookSearch)
         Assert.Equal(22, FormFixture.Rows())
+        Assert.Equal(Numbers("ListPrice").OrderByDescending(Function(i) i), Numbers("ListPrice"))
         FormFixture.UseList(1)
         FormFixture.Search(gfrmMain.cmdBookSearch)
         Assert.Equal(Enumerable.Range(1, 20), Numbers("ItemNum"))

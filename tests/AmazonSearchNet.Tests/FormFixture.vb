@@ -14,6 +14,7 @@ Public Class FormFixture
     Public Shared ReadOnly strInfoFile As String = Path.Combine(strAppPath, "info.xml")
     Public Shared ReadOnly proxyGood As New WebProxy("http://127.0.0.1:18091")
     Public Shared ReadOnly proxyWrongKey As New WebProxy("http://127.0.0.1:18092")
+    Public Shared strStartState As String
     Private Shared m_frm As frmAmazonSearch
     Private m_servers As New List(Of Process)
 
@@ -35,6 +36,9 @@ Public Class FormFixture
         ui.IsBackground = True
         ui.Start()
         started.WaitOne()
+        strStartState = Run(Function() String.Join("|", gfrmMain.Location, gfrmMain.Size, gfrmMain.USToolStripMenuItem.Checked, gfrmMain.optForeignBook.Enabled,
+                                                   gfrmMain.Controls.Find("cboBookBrowseNode", True)(0).Visible,
+                                                   String.Join(",", From o In gfrmMain.cboBookPublisher.Items Select strText = o.ToString())))
     End Sub
 
     Private Function StartServer(ByVal strServer As String, ByVal strPort As String, ByVal strKey As String) As Process

@@ -95,8 +95,12 @@ Public Class asItemListView : Inherits asListView
         Return m_oFoldManager.EditFoldColumnInfo(enumColumnFoldStatus)
     End Function
 
-    ' A column shown or hidden in the Column menu is put in or taken out of the open rows.
+    ' A column shown or hidden in the Column menu is put in or taken out of the open rows. A folded
+    ' list is unfolded first, while the fold manager's indexes still fit the columns, and folded again after.
     Private Sub m_oColumnInfo_Changed(ByVal sender As Object, ByVal e As ColumnChangedEventArgs) Handles m_oColumnInfo.Changed
+        Dim enumFold As ColumnFoldStatus = m_oFoldManager.enumFoldStatus
+        If enumFold <> ColumnFoldStatus.stNoFold Then m_oFoldManager.DoFoldColumn(enumFold)
+        BeginUpdate()
         If e.oColumn.blnVisible Then
             Columns.Insert(e.intIndex, NewColumnHeader(e.oColumn))
             For Each lvi As ListViewItem In Items
@@ -104,12 +108,14 @@ Public Class asItemListView : Inherits asListView
                 lvi.SubItems.Insert(e.intIndex, New ListViewItem.ListViewSubItem(lvi, oItem.GetValue(e.oColumn.strName)))
             Next
         Else
-            Columns.RemoveAt(e.intIndex)
             For Each lvi As ListViewItem In Items
                 lvi.SubItems.RemoveAt(e.intIndex)
             Next
+            Columns.RemoveAt(e.intIndex)
         End If
+        EndUpdate()
         m_oFoldManager.Init(m_oColumnInfo)
+        If enumFold <> ColumnFoldStatus.stNoFold Then m_oFoldManager.DoFoldColumn(enumFold)
     End Sub
 
     Protected Overrides Sub OnItemChecked(ByVal e As System.Windows.Forms.ItemCheckedEventArgs)

@@ -18,6 +18,12 @@ Public Class clsFoldColumnManager
         m_LV = LV
     End Sub
 
+    Public ReadOnly Property enumFoldStatus() As ColumnFoldStatus
+        Get
+            Return m_enumColumnFoldStatus
+        End Get
+    End Property
+
     ''' <summary>
     ''' 指定された項目の列折畳位置を設定する。
     ''' </summary>
@@ -74,7 +80,7 @@ Public Class clsFoldColumnManager
         Dim intValidColumns As Integer = m_LV.Columns.Count
         Dim FoldColumnColor As Color = mOption.opt.FoldColumnColor
 
-        m_LV.Visible = False  ' 再描画中止
+        m_LV.BeginUpdate()  ' 再描画中止
 
         Dim intStartIndex As Integer
         Dim intEndIndex As Integer
@@ -145,7 +151,7 @@ Public Class clsFoldColumnManager
                 mMessage.DebMsg(Me, "DoFoldColumn : enumColumnFoldType=" & enumColumnFoldType & ", m_enumColumnFoldStatus=" & m_enumColumnFoldStatus)
                 Exit Sub
         End Select
-        m_LV.Visible = True  ' 再描画ON
+        m_LV.EndUpdate()  ' 再描画ON
     End Sub
 
     Private Sub RestoreColumn(ByVal intStartColumn As Integer, ByVal intEndColumn As Integer)

@@ -12,6 +12,10 @@ Public Class ListTests
         Return (From s In FormFixture.Column(strName) Select CInt(New String(s.Where(AddressOf Char.IsDigit).ToArray()))).ToArray()
     End Function
 
+    Private Function Widths() As Integer()
+        Return FormFixture.Run(Function() (From ch As ColumnHeader In clview.LV.Columns Select ch.Width).ToArray())
+    End Function
+
     <Fact>
     Public Sub HeaderClicksSortAsTextOrNumbersAndASecondClickReverses()
         FormFixture.UseList(1)
@@ -41,15 +45,14 @@ Public Class ListTests
     <Fact>
     Public Sub F1AndF2FoldTheColumnsAndTheColourIsKept()
         FormFixture.SearchAll(1, gfrmMain.cmdBookSearch, Sub() gfrmMain.cboBookKeywords.Text = "物語")
-        Dim widths As Func(Of Integer()) = Function() FormFixture.Run(Function() (From ch As ColumnHeader In clview.LV.Columns Select ch.Width).ToArray())
-        Dim before() As Integer = widths()
+        Dim before() As Integer = Widths()
         FormFixture.Run(Sub() Key_Down(New KeyEventArgs(Keys.F1)))
-        Assert.Equal({0, 0, 0, 0}, widths().Skip(3).Take(4))
+        Assert.Equal({0, 0, 0, 0}, Widths().Skip(3).Take(4))
         Assert.Equal("Show Column [4-7]", FormFixture.Run(Function() clview.LV.EditFoldColumnInfo(ColumnFoldStatus.stFold1)))
         FormFixture.Run(Sub() Key_Down(New KeyEventArgs(Keys.F1)))
-        Assert.Equal(before, widths())
+        Assert.Equal(before, Widths())
         FormFixture.Run(Sub() Key_Down(New KeyEventArgs(Keys.F2)))
-        Assert.All(widths().Skip(3).Take(10), Sub(w) Assert.Equal(0, w))
+        Assert.All(Widths().Skip(3).Take(10), Sub(w) Assert.Equal(0, w))
 
         FormFixture.Run(Sub() gfrmMain.FoldColumnColorToolStripMenuItem.DropDownItems("Red").PerformClick())
         Assert.Equal(Color.Red, FormFixture.Run(Function() clview.LV.Items(0).SubItems(13).ForeColor))
@@ -58,15 +61,22 @@ Public Class ListTests
                             Key_Down(New KeyEventArgs(Keys.F2))
                             gfrmMain.FoldColumnColorToolStripMenuItem.DropDownItems("Blue").PerformClick()
                         End Sub)
-        Assert.Equal(before, widths())
+        Assert.Equal(before, Widths())
     End Sub
 
     <Fact>
     Public Sub ColumnMenuChangesTheOpenListAndTheNextSearchAndIsKept()
         FormFixture.SearchAll(1, gfrmMain.cmdBookSearch, Sub() gfrmMain.cboBookKeywords.Text = "物語")
         Dim menu As ToolStripMenuItem = FormFixture.Run(Function() CType(gfrmMain.ColumnToolStripMenuItem.DropDownItems("BookBindingToolStripMenuItem"), ToolStripMenuItem))
+        Dim before As List(Of Integer) = Widths().ToList()
+        before.RemoveAt(FormFixture.Run(Function() clview.LV.Columns.IndexOfKey("Binding")))
         Try
-            FormFixture.Run(Sub() menu.PerformClick())
+            FormFixture.Run(Sub()
+                                Key_Down(New KeyEventArgs(Keys.F1))
+                                menu.PerformClick()
+                                Key_Down(New KeyEventArgs(Keys.F1))
+                            End Sub)
+            Assert.Equal(before, Widths())
             Assert.False(FormFixture.Run(Function() clview.LV.Columns.ContainsKey("Binding")))
             Assert.Equal(22, FormFixture.Column("NumberOfPages").Length)
             Assert.Contains("BookColumn=NumberOfPages" & vbCrLf, File.ReadAllText(FormFixture.strIniFile))
@@ -87,6 +97,8 @@ Public Class ListTests
                                                    End Function)
         Assert.Equal({"Hide Column [4-7]", "Hide Column [4-13]", "", "Compare List (3)", "SimilarProduct (1)", "No ListmaniaList", "",
                       "Browse Offers Page", "Browse Reviews Page", "", "Clear List"}, strItems)
+        Dim oItem As clsItem = FormFixture.Run(Function() CType(clview.LV.Items(0).Tag, clsTagItemListViewItem).oItem)
+        Assert.Contains(oItem.GetValue("ASIN"), oItem.GetUrl("Reviews"))
         FormFixture.Post(Sub() FormFixture.OpenMenu().Items("Clear List").PerformClick())
         Assert.Contains("List 1", FormFixture.AnswerBox("Yes"))
         Assert.Null(FormFixture.Run(Function() clview.si))

@@ -166,6 +166,9 @@ Module EcsServer
         For Each elItem As XmlElement In lstFound.Skip((intPage - 1) * m_intPageSize).Take(m_intPageSize)
             Dim elCopy As XmlElement = doc.ImportNode(elItem, True)
             elCopy.RemoveAllAttributes()
+            ' Every item's CustomerReviews names its review page on the item's own site.
+            Dim elReviews As XmlElement = If(elCopy("CustomerReviews"), elCopy.AppendChild(doc.CreateElement("CustomerReviews")))
+            AddText(elReviews, "IFrameURL", "http://www.amazon." & If(strSite = "JP", "co.jp", If(strSite = "UK", "co.uk", "com")) & "/reviews/iframe?asin=" & elCopy("ASIN").InnerText)
             elItems.AppendChild(elCopy)
         Next
         Return elItems

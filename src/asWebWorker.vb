@@ -175,11 +175,11 @@ Public Class asWebWorker
 
             Case ThreadResult.trNormal
                 mMessage.DebPri(Me, "OnRunWorkerCompleted : スレッドは正常終了しました。" & strProcessCount)
-                ' After a normal end the stack should be empty, and any leftover searches are
-                ' discarded.
+                ' A search queued after the loop found the stack empty, while IsBusy still held
+                ' back its start, is left here: the worker runs again for it.
                 If m_oss.Count <> 0 Then
                     mMessage.DebMsg(Me, "OnRunWorkerCompleted : gss.Count=" & m_oss.Count)
-                    m_oss = New clsSearchStack
+                    RunWorkerAsync()
                 End If
             Case ThreadResult.trError
                 mMessage.DebPri(Me, "OnRunWorkerCompleted : スレッド処理中にエラーが発生しました。" & strProcessCount)

@@ -214,29 +214,38 @@ Public Class clsSearchStack
     Private m_lstSearchStack As _
         New Generic.List(Of ISearch)
 
+    ' The UI thread pushes while the worker thread reads and removes, so each step holds the lock.
     Public Sub Push(ByVal isearch As ISearch)
-        m_lstSearchStack.Insert(0, isearch)
+        SyncLock m_lstSearchStack
+            m_lstSearchStack.Insert(0, isearch)
+        End SyncLock
     End Sub
 
     Public Function Top() As ISearch
-        If m_lstSearchStack.Count > 0 Then
-            Return m_lstSearchStack(0)
-        End If
+        SyncLock m_lstSearchStack
+            If m_lstSearchStack.Count > 0 Then
+                Return m_lstSearchStack(0)
+            End If
+        End SyncLock
         Return Nothing
     End Function
 
     Public Sub Remove(ByVal isearch As ISearch)
-        If Not m_lstSearchStack.Contains(isearch) Then
-            mMessage.DebMsg(Me, "Remove : isearch not found.")
-            Exit Sub
-        End If
+        SyncLock m_lstSearchStack
+            If Not m_lstSearchStack.Contains(isearch) Then
+                mMessage.DebMsg(Me, "Remove : isearch not found.")
+                Exit Sub
+            End If
 
-        m_lstSearchStack.Remove(isearch)
+            m_lstSearchStack.Remove(isearch)
+        End SyncLock
 
     End Sub
 
     Public Function Count() As Integer
-        Return m_lstSearchStack.Count
+        SyncLock m_lstSearchStack
+            Return m_lstSearchStack.Count
+        End SyncLock
     End Function
 
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator

@@ -442,7 +442,7 @@ Public Class clsSortOrderItemsUK
         m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling", True))
         m_lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
         m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: older to newer"))
+        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older"))
         m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
         m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
         m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))

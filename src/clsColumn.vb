@@ -395,7 +395,7 @@ Public Class clsColumnInfo
     End Sub
 
     ''' <summary>
-    ''' Returns the first visible index greater than intBaseIndex, or 0 when there is none.
+    ''' Returns the first visible index not below intBaseIndex, or 0 when there is none.
     ''' </summary>
     Private Function GetNextVisibleColumnIndex(intBaseIndex As Integer) As Integer
         Dim kvp As KeyValuePair(Of String, clsColumn)
@@ -407,7 +407,7 @@ Public Class clsColumnInfo
         For Each kvp In m_dicColumn
             oColumn = kvp.Value
             If oColumn.blnVisible Then
-                If intIndex > intBaseIndex Then
+                If intIndex >= intBaseIndex Then
                     Return intIndex
                 End If
 

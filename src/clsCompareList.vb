@@ -132,7 +132,11 @@ ie_end:
     Private Sub CompareIt()
         Dim kv1, kv2 As KeyValuePair(Of String, List(Of ListViewItem))
         ' Both passes are needed, because each one collects only its own list's items. Example: an
-        ' ASIN once in LV1 and twice in LV2 puts three items in m_lstCommon.
+        ' ASIN once in LV1 and twice in LV2 puts three items in m_lstCommon. An earlier run's
+        ' items are dropped first.
+        m_lstCommon.Clear()
+        m_lstOnly1.Clear()
+        m_lstOnly2.Clear()
         For Each kv1 In m_dic1
             If m_dic2.ContainsKey(kv1.Key) Then
                 m_lstCommon.AddRange(kv1.Value.ToArray)

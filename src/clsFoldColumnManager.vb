@@ -98,6 +98,7 @@ Public Class clsFoldColumnManager
                         intEndIndex = m_intEndColumn2
                     Case Else
                         mMessage.DebMsg(Me, "DoFoldColumn : m_enumColumnFoldStatus=" & m_enumColumnFoldStatus & ", enumColumnFoldType=" & enumColumnFoldType)
+                        m_LV.EndUpdate()
                         Exit Sub
                 End Select
                 FoldColumn(intStartIndex, intEndIndex)
@@ -123,6 +124,7 @@ Public Class clsFoldColumnManager
                         m_enumColumnFoldStatus = enumColumnFoldType
                     Case Else
                         mMessage.DebMsg(Me, "DoFoldColumn : m_enumColumnFoldStatus=" & m_enumColumnFoldStatus & ", enumColumnFoldType=" & enumColumnFoldType)
+                        m_LV.EndUpdate()
                         Exit Sub
                 End Select
             Case ColumnFoldStatus.stFold2
@@ -145,10 +147,12 @@ Public Class clsFoldColumnManager
                         m_enumColumnFoldStatus = ColumnFoldStatus.stNoFold
                     Case Else
                         mMessage.DebMsg(Me, "DoFoldColumn : m_enumColumnFoldStatus=" & m_enumColumnFoldStatus & ", enumColumnFoldType=" & enumColumnFoldType)
+                        m_LV.EndUpdate()
                         Exit Sub
                 End Select
             Case Else
                 mMessage.DebMsg(Me, "DoFoldColumn : enumColumnFoldType=" & enumColumnFoldType & ", m_enumColumnFoldStatus=" & m_enumColumnFoldStatus)
+                m_LV.EndUpdate()
                 Exit Sub
         End Select
         m_LV.EndUpdate()  ' 再描画ON
@@ -272,13 +276,13 @@ Public Class clsFoldColumnManager
             Case ColumnFoldStatus.stNoFold
                 Return intNormalWidth
             Case ColumnFoldStatus.stFold1
-                If intColumnIndex > m_intStartColumn And intColumnIndex <= m_intEndColumn1 Then
+                If intColumnIndex >= m_intStartColumn And intColumnIndex <= m_intEndColumn1 Then
                     Return 0
                 Else
                     Return intNormalWidth
                 End If
             Case ColumnFoldStatus.stFold2
-                If intColumnIndex > m_intStartColumn And intColumnIndex <= m_intEndColumn2 Then
+                If intColumnIndex >= m_intStartColumn And intColumnIndex <= m_intEndColumn2 Then
                     Return 0
                 Else
                     Return intNormalWidth

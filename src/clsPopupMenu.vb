@@ -24,6 +24,14 @@ Public Class clsPopupMenu
     Public Sub New(Optional ByVal blnShowImageMargin As Boolean = False)
         'アイコンを表示するか？
         m_oContextMenuStrip.ShowImageMargin = blnShowImageMargin
+        AddHandler m_oContextMenuStrip.Closed, AddressOf MenuClosed
+    End Sub
+    ''' <summary>
+    ''' Closed comes before the clicked entry's Click, so the strip is released from the message
+    ''' queue once that has run.
+    ''' </summary>
+    Private Sub MenuClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs)
+        m_oContextMenuStrip.BeginInvoke(New MethodInvoker(AddressOf m_oContextMenuStrip.Dispose))
     End Sub
     ''' <summary>
     ''' メニューを表示

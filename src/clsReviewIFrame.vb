@@ -235,7 +235,7 @@ Public Class clsReviews
 		Pause()
 	End Sub
 
-	Public ReadOnly Property enumStatus() As SearchStatus Implements ISearch.enumStatus
+	Public Overridable ReadOnly Property enumStatus() As SearchStatus Implements ISearch.enumStatus
 		Get
 			Return m_enumStatus
 		End Get
@@ -262,7 +262,7 @@ Public Class clsReviewsNull
 	Public Sub New(si As clsSearchInfo)
 		MyBase.New(si)
 	End Sub
-	ReadOnly Property enumStatus As SearchStatus
+	Overrides ReadOnly Property enumStatus As SearchStatus
 		Get
 			Return SearchStatus.Done
 		End Get

@@ -28,6 +28,7 @@ Public Class clsSearchInfo
 
         m_cmdSearch = cmdSearch
         m_enumItemType = sp.enumItemType
+        m_enumItemCode = sp.enumItemCode
         m_oItemInfo = mItemInfo.GetItemInfo(sp.strItem)
         m_sp = sp
         m_oAwsRequest = New clsAwsRequestItem(sp)

@@ -102,7 +102,7 @@ Public Class clsSearchParamItem
         If Len(strArtist) > 0 Then
             strTotal &= "Artist : " & strArtist & vbCrLf
         End If
-        strEditedInfomation = mShowInfo.EditArray(New String() {strAuthor, strAuthor2}, False)
+        strEditedInfomation = mShowInfo.EditArray(New String() {strAuthor, strAuthor2}, blnAuthorAnd)
         If Len(strEditedInfomation) > 0 Then
             strTotal &= "Author : " & strEditedInfomation & vbCrLf
         End If

@@ -170,10 +170,12 @@ Public Class clsSubViews
 
       If e.blnVisible = False Then
          ' Visible が False の場合は非表示にする
+         ' The selection is read before the page goes, which shifts the pages after it.
+         Dim blnSelected As Boolean = (intTabIndex = m_tabSubList.SelectedIndex)
          Remove(intTabIndex)
 
          Dim intSelectedTab As Integer = -1
-         If intTabIndex = m_tabSubList.SelectedIndex Then
+         If blnSelected Then
             ' 非表示になるタブを選択中の場合
             'カーソルを先のタブに移す
             If intTabIndex > 0 Then

@@ -104,9 +104,9 @@ Public Class clsTracks
     End Function
 
     ''' <summary>
-    ''' Matches each title against every track name. With blnTrackAnd every title must match, and
-    ''' the first miss returns False; otherwise the first match returns True. An empty title list
-    ''' returns False.
+    ''' Matches each title against every track name. With blnTrackAnd every title that is not blank
+    ''' must match, and the first miss returns False; otherwise the first match returns True. An
+    ''' empty title list returns False.
     ''' </summary>
     Public Function SongSearch(lstTitle As List(Of String), blnTrackAnd As Boolean) As Boolean
         Dim strTitle As String
@@ -141,7 +141,8 @@ Public Class clsTracks
         Next
 
         If blnTrackAnd Then
-            If intMatched = lstTitle.Count Then
+            ' A miss has returned already, so every title that is not blank matched.
+            If intMatched > 0 Then
                 Return True
             Else
                 Return False

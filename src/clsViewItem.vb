@@ -70,18 +70,20 @@ Public Class clsViewItem
     End Function
 
     Public Function GetImageFromWeb2(ByVal strImageUrl As String) As Image
-        Dim wc As New WebClient
-        Dim sm As Stream = wc.OpenRead(strImageUrl)
-        Dim strContentType As String = wc.ResponseHeaders.Item("Content-Type")
-        Dim img As Image
-        If strContentType.StartsWith("image/") Then
-            img = Image.FromStream(sm)
-        Else
-            DebMsg(Me, "ShowImage : コンテンツがイメージではありません")
-            img = Nothing
-        End If
-        sm.Close()
-        Return img
+        Using wc As New WebClient, sm As Stream = wc.OpenRead(strImageUrl)
+            Dim strContentType As String = wc.ResponseHeaders.Item("Content-Type")
+            Dim img As Image
+            If strContentType.StartsWith("image/") Then
+                ' The image reads its stream as long as it lives, so it gets a copy that stays open.
+                Dim ms As New MemoryStream
+                sm.CopyTo(ms)
+                img = Image.FromStream(ms)
+            Else
+                DebMsg(Me, "ShowImage : コンテンツがイメージではありません")
+                img = Nothing
+            End If
+            Return img
+        End Using
     End Function
 
 

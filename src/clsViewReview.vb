@@ -203,6 +203,8 @@ Public Class clsViewReview
     Dim i As Integer
 
     '----- Disp -----
+    ' The first reviews to arrive replace "(No Review)".
+    If m_intDisplayCount = 0 Then SetText(0)
     For i = m_intDisplayCount To m_oReviews.Count - 1
       m_LV.AddLine(m_oReviews.Item(i))
       m_intDisplayCount += 1

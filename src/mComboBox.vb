@@ -101,6 +101,7 @@ Module mComboBox
             m_lstBookControl.Add(.lblBookPublisher)
             m_lstBookControl.Add(lblAuthor)
             m_lstBookControl.Add(lblSubject)
+            m_lstBookControl.Add(lblBrowseNode)
             m_lstBookControl.Add(lblPower)
 
             Dim lblVideoBrowseNode As New asLabelEx2("lblVideoBrowseNode", "BrowseNode", "BrowseNode:", .lblVideoPublisher, .tpgSearchVideo)

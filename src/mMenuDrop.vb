@@ -5,7 +5,7 @@ Module mMenuDrop
 
     Public Sub MenuDrop(ByVal dlgMenuItemClick As [Delegate], ByVal lst As List(Of String), _
     ByVal pt As Point)
-        Dim menu As New ContextMenuStrip
+        Dim menu As ContextMenuStrip
 
         Dim i As Integer = 0
         menu = New ContextMenuStrip
@@ -21,6 +21,8 @@ Module mMenuDrop
             menuParent.Enabled = False
             menu.Items.Add(menuParent)
         End If
+        ' Released once closed and the clicked entry's Click has run.
+        AddHandler menu.Closed, Sub() menu.BeginInvoke(New MethodInvoker(AddressOf menu.Dispose))
         ' pt is taken as a screen coordinate.
         menu.Show(pt, ToolStripDropDownDirection.Right)
     End Sub

@@ -43,6 +43,8 @@ Module mMenuSubList
         objContextMenuStrip.Items.Add(CreateMenuItem("Uncheck All", EventHandlerDelegate, _
                                                      strTagUncheckAll, Not m_lvwSubList.isCheckedAll(False)))
 
+        ' Released once closed and the clicked entry's Click has run.
+        AddHandler objContextMenuStrip.Closed, Sub() objContextMenuStrip.BeginInvoke(New MethodInvoker(AddressOf objContextMenuStrip.Dispose))
         objContextMenuStrip.Show(pt, ToolStripDropDownDirection.Right)
     End Sub
 

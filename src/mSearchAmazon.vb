@@ -122,10 +122,11 @@ Module mSearchAmazon
             ca = New clsSearchInfo(view, sp, cmdSearch)
         End If
 
-        ' All jobs share one worker, so the job is queued and started first, and the worker is
-        ' launched only when idle.
-        m_bw.AddSearchJob(ca)
+        ' All jobs share one worker, so the job is started and queued first, and the worker is
+        ' launched only when idle. A resumed job queued before Start would still read atPause and
+        ' could be dropped by a busy worker.
         ca.Start()
+        m_bw.AddSearchJob(ca)
 
         If Not m_bw.IsBusy Then
             m_bw.RunWorkerAsync()
@@ -169,8 +170,8 @@ Module mSearchAmazon
                 rcv.oAwsReviewRequest = New clsAwsRequestReview(sp)
         End Select
 
-        m_bw.AddSearchJob(rcv)
         rcv.Start()
+        m_bw.AddSearchJob(rcv)
 
         If Not m_bw.IsBusy Then
             m_bw.RunWorkerAsync()

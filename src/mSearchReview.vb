@@ -117,8 +117,11 @@ Module mSearchReview
 
         m_oTimer.setTime()
         oItem.oReviews.si.UpdateViewColumn(oItem, "CustomerReview")
+        ' An item that a later ReviewSearch dropped belongs to a chain that has ended; the new
+        ' chain goes on from its own callback.
         If Not m_lstItem.Remove(oItem) Then
             DebMsg("ReviewSearch_cb : oItem not found - title=" & oItem.GetValue("Title"))
+            Exit Sub
         End If
 
         DoReviewSearch()

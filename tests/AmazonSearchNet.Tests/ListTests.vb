@@ -78,6 +78,8 @@ Public Class ListTests
                             End Sub)
             Assert.Equal(before, Widths())
             Assert.False(FormFixture.Run(Function() clview.LV.Columns.ContainsKey("Binding")))
+            ' The hidden column's next visible column is the one that took its place.
+            Assert.Equal(FormFixture.Run(Function() clview.LV.Columns.IndexOfKey("NumberOfPages")), FormFixture.Run(Function() clview.si.oItemInfo.oColumnInfo.GetList()("Binding").intNextVisibleIndex))
             Assert.Equal(22, FormFixture.Column("NumberOfPages").Length)
             Assert.Contains("BookColumn=NumberOfPages" & vbCrLf, File.ReadAllText(FormFixture.strIniFile))
             FormFixture.SearchAll(2, gfrmMain.cmdBookSearch, Sub() gfrmMain.cboBookKeywords.Text = "物語")

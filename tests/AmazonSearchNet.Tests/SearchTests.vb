@@ -17,6 +17,7 @@ Public Class SearchTests
         Assert.Equal(20, FormFixture.Column("Title").Length)
         Assert.Equal("Total Pages 3 Received Pages 2 Total Results 22 20 Items", FormFixture.Strip())
         Assert.Equal("Continue", FormFixture.Run(Function() gfrmMain.cmdBookSearch.Text))
+        Assert.Equal(ItemCode.Book, FormFixture.Run(Function() clview.si.enumItemCode))
         FormFixture.Search(gfrmMain.cmdBookSearch)
         Assert.Equal(22, FormFixture.Column("Title").Length)
         Assert.All(FormFixture.Column("Title"), Sub(s) Assert.Contains("物語", s))

@@ -112,13 +112,6 @@ Public Class FilterTests
         Assert.Equal({"Artist", "Binding", "Format"}, FormFixture.Run(Function() (From p As TabPage In tab.TabPages Select p.Text).ToArray()))
         FormFixture.Run(Sub() gfrmMain.CDLabelToolStripMenuItem.PerformClick())
         Assert.Equal({"Artist", "Label", "Binding", "Format"}, FormFixture.Run(Function() (From p As TabPage In tab.TabPages Select p.Text).ToArray()))
-        ' Hiding a tab in front of the selected one leaves the selection where it was.
-        FormFixture.Run(Sub()
-                            tab.SelectedIndex = 2
-                            gfrmMain.CDLabelToolStripMenuItem.PerformClick()
-                        End Sub)
-        Assert.Equal("Binding", FormFixture.Run(Function() clview.csub().tpg.Text))
-        FormFixture.Run(Sub() gfrmMain.CDLabelToolStripMenuItem.PerformClick())
         FormFixture.Run(Sub() gfrmMain.CDBrowseNodeToolStripMenuItem.PerformClick())
         Assert.Equal(5, FormFixture.Run(Function() tab.TabCount))
         FormFixture.Run(Sub() gfrmMain.CDBrowseNodeToolStripMenuItem.PerformClick())

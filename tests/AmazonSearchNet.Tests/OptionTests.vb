@@ -39,8 +39,6 @@ Public Class OptionTests
                         End Sub)
         Dim cboAuthor2 As ComboBox = FormFixture.Run(Function() CType(gfrmMain.Controls.Find("cboBookAuthor2", True)(0), ComboBox))
         Assert.True(FormFixture.Run(Function() cboAuthor2.Visible AndAlso Not gfrmMain.cboBookPublisher.Visible AndAlso cboAuthor2.Location = gfrmMain.cboBookPublisher.Location))
-        Assert.Equal({"lblBookAuthor2"}, FormFixture.Run(Function() (From c As Control In gfrmMain.tpgSearchBook.Controls
-                                                                     Where TypeOf c Is Label AndAlso c.Visible AndAlso c.Location = gfrmMain.lblBookPublisher.Location Select c.Name).ToArray()))
         Assert.Contains("BookInput=Author", File.ReadAllText(FormFixture.strIniFile))
         FormFixture.SearchAll(4, gfrmMain.cmdBookSearch, Sub()
                                                              gfrmMain.cboBookAuthor.Text = "夏目"

@@ -35,5 +35,15 @@ Partial Class frmAmazonSearch
     Public WithEvents cboBookSortOrder As AmazonSearchNet.asComboBoxSortOrder
     Public WithEvents fraTitleAndOr As System.Windows.Forms.Panel
     Public WithEvents optBookTitleOr As System.Windows.Forms.RadioButton
+    Public WithEvents optBookTitleAnd As System.Windows.Forms.RadioButton
+    Public WithEvents lblBookSortOrder As System.Windows.Forms.Label
+    Public WithEvents lblBookKeywords As System.Windows.Forms.Label
+    Public WithEvents lblBookAuthor As System.Windows.Forms.Label
+    Public WithEvents lblBookTitle As System.Windows.Forms.Label
+    Public WithEvents cboBookPublisher As asComboBox
+    Public WithEvents lblBookPublisher As System.Windows.Forms.Label
+    Public WithEvents lblCDBrowseNode As System.Windows.Forms.Label
+    Public WithEvents cboVideoPublisher As asComboBox
+    Public WithEvents lblVideoPublisher As System.Windows.Forms.Label
 
 End Class

@@ -304,49 +304,49 @@ Public Class clsSortOrderItemsJP
     Public Sub New()
         ' The base constructor runs implicitly before this line, so m_dicSortOrderItems already
         ' exists when Add is called.
-        Dim m_lstSortOrderItems As List(Of clsSortOrderItem)
+        Dim lstSortOrderItems As List(Of clsSortOrderItem)
 
         ' 本
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
         ' Each list marks exactly one entry as default. Keep it that way when editing any list
         ' here.
-        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
         ' The "(none)" entry carries an empty parameter and is kept last in every list.
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
         ' Dictionary.Add throws on a duplicate key, so each ItemType can be registered only once
         ' per locale.
-        m_dicSortOrderItems.Add(ItemType.Book, m_lstSortOrderItems)
+        m_dicSortOrderItems.Add(ItemType.Book, lstSortOrderItems)
 
         ' CD
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-orig-rel-date", "Release date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Release date: older to newer"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.CD, m_lstSortOrderItems)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-orig-rel-date", "Release date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Release date: older to newer"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.CD, lstSortOrderItems)
 
         ' DVD, VHS
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-orig-rel-date", "Release date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Release date: older to newer"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-orig-rel-date", "Release date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Release date: older to newer"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
         ' DVD and VHS share the single ItemType.Video key, so they always get the same sort
         ' orders.
-        m_dicSortOrderItems.Add(ItemType.Video, m_lstSortOrderItems)
+        m_dicSortOrderItems.Add(ItemType.Video, lstSortOrderItems)
     End Sub
 End Class
 ''' <summary>
@@ -360,43 +360,43 @@ Public Class clsSortOrderItemsUS
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub New()
-        Dim m_lstSortOrderItems As List(Of clsSortOrderItem)
+        Dim lstSortOrderItems As List(Of clsSortOrderItem)
 
         ' Book
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.Book, m_lstSortOrderItems)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.Book, lstSortOrderItems)
 
         ' CD
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-price", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Original Release date: newer to older"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("release-date", "Latest Release date: older to newer"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("releasedate", "Release date: most recent to oldest"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-releasedate", "Release date: oldest to most recent", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.CD, m_lstSortOrderItems)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-price", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("orig-rel-date", "Original Release date: newer to older"))
+        lstSortOrderItems.Add(New clsSortOrderItem("release-date", "Latest Release date: older to newer"))
+        lstSortOrderItems.Add(New clsSortOrderItem("releasedate", "Release date: most recent to oldest"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-releasedate", "Release date: oldest to most recent", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.CD, lstSortOrderItems)
 
         ' DVD, VHS
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-price", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-price", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
         ' The US video list has no salesrank entry and has five entries, fewer than the other
         ' lists.
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-video-release-date", "Release date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.Video, m_lstSortOrderItems)
+        lstSortOrderItems.Add(New clsSortOrderItem("-video-release-date", "Release date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.Video, lstSortOrderItems)
     End Sub
 End Class
 ''' <summary>
@@ -410,43 +410,43 @@ Public Class clsSortOrderItemsUK
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub New()
-        Dim m_lstSortOrderItems As List(Of clsSortOrderItem)
+        Dim lstSortOrderItems As List(Of clsSortOrderItem)
 
         ' Book
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.Book, m_lstSortOrderItems)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("pricerank", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.Book, lstSortOrderItems)
 
         ' CD
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("releasedate", "Release date: most recent to oldest"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-releasedate", "Release date: oldest to most recent", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.CD, m_lstSortOrderItems)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling"))
+        lstSortOrderItems.Add(New clsSortOrderItem("releasedate", "Release date: most recent to oldest"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-releasedate", "Release date: oldest to most recent", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.CD, lstSortOrderItems)
 
         ' DVD, VHS
-        m_lstSortOrderItems = New List(Of clsSortOrderItem)
+        lstSortOrderItems = New List(Of clsSortOrderItem)
         ' In the UK video list the default is the first entry, unlike the other lists, where it
         ' sits in the middle.
-        m_lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling", True))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
-        m_lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
-        m_dicSortOrderItems.Add(ItemType.Video, m_lstSortOrderItems)
+        lstSortOrderItems.Add(New clsSortOrderItem("salesrank", "Bestselling", True))
+        lstSortOrderItems.Add(New clsSortOrderItem("price", "Price: low to high"))
+        lstSortOrderItems.Add(New clsSortOrderItem("inverse-pricerank", "Price: high to low"))
+        lstSortOrderItems.Add(New clsSortOrderItem("daterank", "Publication date: newer to older"))
+        lstSortOrderItems.Add(New clsSortOrderItem("titlerank", "Alphabetical: A to Z"))
+        lstSortOrderItems.Add(New clsSortOrderItem("-titlerank", "Alphabetical: Z to A"))
+        lstSortOrderItems.Add(New clsSortOrderItem("", "(none)"))
+        m_dicSortOrderItems.Add(ItemType.Video, lstSortOrderItems)
     End Sub
 End Class
 

@@ -141,7 +141,7 @@ Public Class clsFilter1
     End Function
 
     Public Overrides Function SetAndCheckFilterStatus(ByVal oItem As clsItem) As Boolean
-        Dim IsMatch As Integer
+        Dim intFilterMask As Integer
 
         ' Only an explicit False fails. An unknown review status is treated as having reviews.
         If m_blnHasReview Then
@@ -208,13 +208,13 @@ Public Class clsFilter1
         End If
 
         ' Matched
-        IsMatch = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
+        intFilterMask = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
         ' Can be True even though this filter passed, because another filter's bit may still
         ' hide the item.
-        Return Not (IsMatch = 0)
+        Return Not (intFilterMask = 0)
 NotMatch:
-        IsMatch = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
-        Return Not (IsMatch = 0)
+        intFilterMask = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
+        Return Not (intFilterMask = 0)
     End Function
 
     ''' <summary>
@@ -369,7 +369,7 @@ Public Class clsFilter2
     End Function
 
     Public Overrides Function SetAndCheckFilterStatus(ByVal oItem As clsItem) As Boolean
-        Dim IsMatch As Integer
+        Dim intFilterMask As Integer
         ' A value of 0 skips the test entirely, so every item passes this criterion.
         If m_intTranslate = 1 And Not oItem.blnIsTranslate Then GoTo NotMatch
         If m_intTranslate = 2 And oItem.blnIsTranslate Then GoTo NotMatch
@@ -392,11 +392,11 @@ Public Class clsFilter2
         End If
 
         ' Matched
-        IsMatch = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
-        Return Not (IsMatch = 0)
+        intFilterMask = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
+        Return Not (intFilterMask = 0)
 NotMatch:
-        IsMatch = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
-        Return Not (IsMatch = 0)
+        intFilterMask = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
+        Return Not (intFilterMask = 0)
     End Function
 
     Public Overrides Sub SaveHistory()
@@ -505,7 +505,7 @@ Public Class clsFilterSubList
     End Function
 
     Public Overrides Function SetAndCheckFilterStatus(ByVal oItem As clsItem) As Boolean
-        Dim IsMatch As Integer
+        Dim intFilterMask As Integer
         If m_blnAllChecked Then
             GoTo Matched
         Else
@@ -520,11 +520,11 @@ Public Class clsFilterSubList
 
         End If
         ' NotMatch
-        IsMatch = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
-        Return Not (IsMatch = 0)
+        intFilterMask = oItem.ofs.SetValue(m_intViewIndex, m_intFilterBit, False)
+        Return Not (intFilterMask = 0)
 Matched:
-        IsMatch = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
-        Return Not (IsMatch = 0)
+        intFilterMask = oItem.ofs.UnsetValue(m_intViewIndex, m_intFilterBit)
+        Return Not (intFilterMask = 0)
     End Function
 
     Public Overrides Sub SaveHistory()

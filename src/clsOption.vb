@@ -519,7 +519,7 @@ ErrorHandle:
 
         Dim strAry() As String = Split(strValue, ",")
         Dim intRet As Integer = 0
-        Dim intSucc As Integer = 0
+        Dim intFailCount As Integer = 0
         Dim strName As String
         For Each strName In strAry
             ' Empty pieces from doubled or trailing commas are skipped. "Title,,Price," gives
@@ -529,13 +529,13 @@ ErrorHandle:
                 ' mode.
                 intRet = m_oOptionColumn.SetVisible(strItem, strName, True)
                 If intRet <> 0 Then
-                    intSucc += 1
+                    intFailCount += 1
                 End If
             End If
         Next
         ' This counts the names that SetVisible did not accept, not the ones applied. Zero
         ' means every listed column was applied.
-        Return intSucc
+        Return intFailCount
     End Function
     Public Function setBookSubList(ByVal strKey As String, ByVal strValue As String) As Integer
         Return setItemSubList("Book", strValue)
@@ -553,18 +553,18 @@ ErrorHandle:
 
         Dim strAry() As String = Split(strValue, ",")
         Dim intRet As Integer = 0
-        Dim intSucc As Integer = 0
+        Dim intFailCount As Integer = 0
         Dim strName As String
         For Each strName In strAry
             If Len(strName) > 0 Then
                 intRet = m_oOptionSubList.SetVisible(strItem, strName, True)
                 If intRet <> 0 Then
-                    intSucc += 1
+                    intFailCount += 1
                 End If
             End If
         Next
         ' As with columns, this is the number of names that SetVisible did not accept.
-        Return intSucc
+        Return intFailCount
     End Function
 
     '折り畳み列の色

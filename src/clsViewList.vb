@@ -27,10 +27,10 @@ Public Class clsViewList
         m_StatusStrip = gfrmMain.StatusStrip1
       Case 1, 2, 3
         ' The 1-based list number, e.g. view index 2 gives list 3.
-        Dim lst As Integer = intViewIndex + 1
-        m_LV = New asItemListViewEx(lst, gfrmMain.lvwItemList1)
+        Dim intListNum As Integer = intViewIndex + 1
+        m_LV = New asItemListViewEx(intListNum, gfrmMain.lvwItemList1)
 
-        Dim sst As New asStatusStripEx(lst, gfrmMain.StatusStrip1)
+        Dim sst As New asStatusStripEx(intListNum, gfrmMain.StatusStrip1)
         sst.Init()
         m_StatusStrip = sst
       Case Else

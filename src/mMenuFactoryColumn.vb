@@ -56,9 +56,9 @@ Module mMenuFactoryColumn
             strMenuText = strItem & " " & strColumnName
 
             strTagName = strItem & strColumnName
-            Dim m_oCommand As clsCommand
-            m_oCommand = New clsCmdSetOptionColumn(strItem, strColumnName)
-            Dim oTag As New clsTagMenuItem(strTagName, m_oCommand)
+            Dim oCommand As clsCommand
+            oCommand = New clsCmdSetOptionColumn(strItem, strColumnName)
+            Dim oTag As New clsTagMenuItem(strTagName, oCommand)
             Dim eventhandler As System.EventHandler
             eventhandler = New System.EventHandler(AddressOf CommonMenuDelegate)
             Dim asToolStripMenuItem As New asToolStripMenuItemEx(strMenuName, oTag, strMenuText, eventhandler)

@@ -12,12 +12,12 @@ Module mParseHelper
     ''' 属性を取得するネストが深かったのでXMLの主に属性を取得するための関数を作成,整理しました
     ''' </remarks>
     Public Function GetNodeAttribute(ByVal node As XmlNode, ByVal strAttributeName As String) As String
-        Dim xnEditorReview As XmlNode
+        Dim xnAttribute As XmlNode
         ' XmlNode.Attributes is Nothing for nodes that are not elements, so node must be an
         ' element.
-        xnEditorReview = node.Attributes.GetNamedItem(strAttributeName)
-        If xnEditorReview IsNot Nothing Then
-            Return xnEditorReview.Value
+        xnAttribute = node.Attributes.GetNamedItem(strAttributeName)
+        If xnAttribute IsNot Nothing Then
+            Return xnAttribute.Value
         Else
             ' A missing attribute gives an empty string, so callers cannot tell a missing
             ' attribute from an empty value.

@@ -37,7 +37,7 @@ Module mSearchAmazon
     Public Sub AmazonSearch(ByVal view As clsViewList, ByVal sp As clsSearchParamItem, ByVal cmdSearch As asSearchButton)
         Dim enumItemType As ItemType
         Dim rc As Integer
-        Dim ca As clsSearchInfo
+        Dim si As clsSearchInfo
 
         '*** dll version check ********************************************
         Dim strAppVersion As String = GetAppMainVersion()
@@ -108,7 +108,7 @@ Module mSearchAmazon
 
         ' Resuming reuses the existing search info, so the pages already received are kept.
         If blnResume Then
-            ca = view.si
+            si = view.si
         Else
             If blnResetDisplay Then
                 If Not ConfirmYesNo( _
@@ -119,14 +119,14 @@ Module mSearchAmazon
                 End If
             End If
             ' 結果をリセットする
-            ca = New clsSearchInfo(view, sp, cmdSearch)
+            si = New clsSearchInfo(view, sp, cmdSearch)
         End If
 
         ' All jobs share one worker, so the job is started and queued first, and the worker is
         ' launched only when idle. A resumed job queued before Start would still read atPause and
         ' could be dropped by a busy worker.
-        ca.Start()
-        m_bw.AddSearchJob(ca)
+        si.Start()
+        m_bw.AddSearchJob(si)
 
         If Not m_bw.IsBusy Then
             m_bw.RunWorkerAsync()

@@ -12,14 +12,13 @@ Public Class clsCompareListDropdownMenu
     Public Sub New(ByVal cur_view As AmazonSearchNet.clsViewList)
         m_strMenuText = "Compare List"
 
-        Dim intIndexE, intIndex As Integer
+        Dim intIndex As Integer
         Dim oViewList As clsViewList
         Dim blnEnable As Boolean
         Dim oCommand As clsCommand
 
         '有効になっているのリストをつくる
         For Each oViewList In gviews.getViewLists()
-            intIndexE = cur_view.intViewIndex
             intIndex = oViewList.intViewIndex
 
             ' The current view is skipped because comparing a list with itself gives nothing.

@@ -63,8 +63,7 @@ Public Class clsItem
     ''' then their own date, binding, publisher or label, and rating.
     ''' </summary>
     Public Overridable Function Description() As String
-        Dim str As String = ""
-        Return str
+        Return ""
     End Function
     Public Sub SetItemNum(ByVal intItemNum As Integer)
         m_intItemNum = intItemNum
@@ -116,7 +115,6 @@ Public Class clsItem
                 m_dicString.Add(strName, strValue)
 
             Case NodeType.ntUnitValue
-                Dim strValue As String = node.InnerText
                 ' Dictionary.Add throws ArgumentException when a node with the same name arrives
                 ' twice for one item.
                 m_dicUnitValue.Add(strName, New clsUnitValue(node))
@@ -603,7 +601,7 @@ Public Class clsItems
     End Function
     Public Function GetEnumerator() As System.Collections.IEnumerator _
     Implements System.Collections.IEnumerable.GetEnumerator
-        Return CType(m_arrItems.GetEnumerator(), System.Collections.IEnumerator)
+        Return m_arrItems.GetEnumerator()
     End Function
 End Class
 '③戻り値クラス

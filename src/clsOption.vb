@@ -377,8 +377,6 @@ Public Class clsOption
         End Select
 ' Any failure during dispatch is reported to the caller only as -1.
 ErrorHandle:
-        Dim strErr As String
-        strErr = Err.Number & " : " & Err.Description
         Return -1
     End Function
     Public Function setxxxx(ByVal strKey As String, ByVal strValue As String) As Integer

@@ -87,7 +87,6 @@ Public Class clsProfileSection
         For Each oPair As KeyValuePair(Of String, String) In m_dicKeyValue
             Dim intRet As Integer = iprofile.SetProfile(oPair.Key, oPair.Value)
             If intRet <> 0 Then
-                Dim strMsg As String = ""
                 m_mgr.CommonErrorMessage(oPair.Key, oPair.Value)
             End If
         Next

@@ -15,8 +15,6 @@ Public Class clsRecentInputs
 
     Public Sub AddArray(ByVal intIndex As Integer, ByVal strText As String)
 
-        Dim strUpper As String = UCase(strText)
-
         ' boundary check
         If intIndex < 0 Or intIndex > g_MAX_RECENT_INPUT_COUNT - 1 Then
             DebMsg(Me, "AddByIndex : intIndex=" & intIndex & " は不正。")

@@ -104,8 +104,7 @@ Public Class clsSubView
           lvwi = m_lvwSubList.Items.Add(art.strName, art.strName, "")
           lvwi.Checked = art.blnChecked
           lvwi.SubItems.Add(art.intCount)
-          Dim tli3 As New clsTagSubListViewItem()
-          lvwi.Tag = tli3
+          lvwi.Tag = New clsTagSubListViewItem()
           lvwi = Nothing
 
           ' The label is recounted only when a row is added, because count changes do not alter

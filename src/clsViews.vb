@@ -90,7 +90,7 @@ Public Class clsViews
 #Region " Property procedures"
 
    Public Function getViewLists() As IEnumerable(Of clsViewList)
-      Return DirectCast(m_view_lists, IEnumerable(Of clsViewList))
+      Return m_view_lists
    End Function
 
    Public Function ActiveViewListCount() As Integer

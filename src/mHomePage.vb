@@ -9,7 +9,6 @@ Module mHomePage
         StartProcessByFile(m_strHomePageUrl)
     End Sub
     Public Function GetHomePageLocationUrl() As String
-        Dim strLocaltionUrl As String = m_strHomePageUrl
-        Return strLocaltionUrl
+        Return m_strHomePageUrl
     End Function
 End Module

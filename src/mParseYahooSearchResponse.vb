@@ -9,8 +9,6 @@ Module mParseYahooSearchResponse
     Function ParseYahooSearchResponse(ByVal doc As XmlDocument) As Integer
 
         Dim intTotalResultsAvailable As Integer
-        Dim intTotalResultsReturned As Integer
-        Dim intFirstResultPosition As Integer
 
         Dim root As XmlElement
         root = doc.DocumentElement
@@ -26,8 +24,6 @@ Module mParseYahooSearchResponse
         End If
 
         intTotalResultsAvailable = mUtil.Cint2(root.GetAttribute("totalResultsAvailable"))
-        intTotalResultsReturned = mUtil.Cint2(root.GetAttribute("totalResultsReturned"))
-        intFirstResultPosition = mUtil.Cint2(root.GetAttribute("firstResultPosition"))
         Return intTotalResultsAvailable
     End Function
 

@@ -49,7 +49,6 @@ L0:
     ''' </summary>
     Public Function CleanupHtmlText(ByVal strHtmlText As String) As String
         Dim strText As String = strHtmlText
-        strText = strText
         strText = Replace(strText, "<p>", vbCrLf)
         strText = Replace(strText, "<br />", vbCrLf)
         strText = Replace(strText, "<br>", vbCrLf)
@@ -62,7 +61,6 @@ L0:
     ''' </summary>
     Public Function AlterHtmlText(ByVal strHtmlText As String) As String
         Dim strText As String = strHtmlText
-        strText = strText
         strText = Replace(strText, vbCrLf, "<br>")
         Return strText
     End Function

@@ -537,11 +537,11 @@ End Class
 ''' the other members raise IndexOutOfRangeException for an index outside 0 to 3.
 ''' </summary>
 Public Class clsFilterStatus
-    Private m_intFilterBit(3) As Integer
+    Private m_intFilterBit(gintMaxViewListCount - 1) As Integer
 
     Public Sub Clear(ByVal intViewIndex As Integer)
         If intViewIndex < 0 Or _
-        intViewIndex >= 4 Then
+        intViewIndex >= gintMaxViewListCount Then
             mMessage.DebMsg(Me, "Clear : intViewIndex=" & intViewIndex & " は不正。")
         Else
             m_intFilterBit(intViewIndex) = 0

@@ -18,8 +18,8 @@ Public Class clsItem
     ''' blnCheckedTmp holds a pending change, and UpdateChecked copies it into the value that the
     ''' default property reads.
     ''' </summary>
-    Private m_blnChecked() As Boolean = New Boolean(3) {}
-    Private m_blnCheckedTmp() As Boolean = New Boolean(3) {}
+    Private m_blnChecked() As Boolean = New Boolean(gintMaxViewListCount - 1) {}
+    Private m_blnCheckedTmp() As Boolean = New Boolean(gintMaxViewListCount - 1) {}
     'Xmlから取得した値を格納
     Private m_dicString As New asDicString
     Private m_dicStrings As New asDicStrings

@@ -112,7 +112,7 @@ Public Class clsRecentInputsCollection
 
         On Error Resume Next
         intNumber = CInt2(strNumber)
-        If intNumber < 1 Or intNumber > 10 Then
+        If intNumber < 1 Or intNumber > g_MAX_RECENT_INPUT_COUNT Then
             Return -1
         End If
 

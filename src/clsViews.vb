@@ -14,7 +14,7 @@ Public Class clsViews
 
    Public Sub New()
 
-      For intViewCount As Integer = 0 To 3
+      For intViewCount As Integer = 0 To gintMaxViewListCount - 1
          m_view_lists.Add(New clsViewList(intViewCount))
       Next
 
@@ -29,7 +29,7 @@ Public Class clsViews
 
    Public Sub ViewChange(ByVal intViewIndex As Integer)
       Select Case intViewIndex
-         Case 0 To 3
+         Case 0 To gintMaxViewListCount - 1
             ' clview changes only for list views. For indexes 4 and up it keeps the last list
             ' view.
             clview = m_view_lists(intViewIndex)
@@ -38,16 +38,16 @@ Public Class clsViews
             If gblnFormLoaded Then
                bmed.ViewChange(clview)
             End If
-            For intIndex As Integer = 0 To 3
+            For intIndex As Integer = 0 To gintMaxViewListCount - 1
                If intIndex = intViewIndex Then
                   m_view_lists.Item(intIndex).Show()
                Else
                   m_view_lists.Item(intIndex).Hide()
                End If
             Next
-         Case 4
+         Case g_intTabIndex_Review
             cview = m_view_review
-         Case 5
+         Case g_intTabIndex_Reviewer
             cview = m_view_reviewer
          ' Indexes 6 to 16 all share one item view.
          Case 6 To 16

@@ -11,8 +11,8 @@ Public Class asToolStripMenuItem
         ' Hides the image margin of the popup submenu.
         DirectCast(DropDown, ContextMenuStrip).ShowImageMargin = False
     End Sub
-    Private Sub asToolStripItem_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
-        DebPri(Me, "asToolStripItem_MouseDown : e.Button=" & CStr(e.Button))
+    Private Sub asToolStripMenuItem_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        DebPri(Me, "asToolStripMenuItem_MouseDown : e.Button=" & CStr(e.Button))
 
         ' A left click keeps the default behaviour. A right click only shows a message.
         Select Case e.Button

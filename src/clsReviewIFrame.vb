@@ -279,7 +279,7 @@ Public Class clsReviewIFrame
 	''' </summary>
 	Private m_strNumberOfReviews As String = "-"
 	Private m_reviewsearch_callback As mSearchReview.ReviewSearch_callback
-	Function GetmNumberOfReviews() As String
+	Function GetNumberOfReviews() As String
 		Return m_strNumberOfReviews
 	End Function
 	Friend Sub search(oItem As clsItem, callback As mSearchReview.ReviewSearch_callback)

@@ -218,17 +218,17 @@ Public Class clsPopupMenu
     ''' <remarks></remarks>
     Private Function CreateMenuItem(ByVal strMenuText As String, ByVal oCommand As clsCommand, ByVal strTagName As String, Optional ByVal blnEnabled As Boolean = True) As asToolStripMenuItem
         ' Every entry made here carries a clsTagMenuItem Tag, which MenuItemClick relies on.
-        Dim m_asToolStripMenuItem As New asToolStripMenuItem()
-        m_asToolStripMenuItem.Enabled = blnEnabled
+        Dim menuitem As New asToolStripMenuItem()
+        menuitem.Enabled = blnEnabled
         'スペースインデントはこっちで入れる
-        m_asToolStripMenuItem.Text = " " & Replace(strMenuText, "&", "&&") 'アンパサンド対策
+        menuitem.Text = " " & Replace(strMenuText, "&", "&&") 'アンパサンド対策
         ' Name keeps the raw text without the leading space or doubled ampersands.
-        m_asToolStripMenuItem.Name = strMenuText
+        menuitem.Name = strMenuText
         ' strTagName, not the displayed text, is what the command receives when the entry is
         ' clicked.
-        m_asToolStripMenuItem.Tag = New clsTagMenuItem(strTagName, oCommand)
-        AddHandler m_asToolStripMenuItem.Click, m_dlg
-        Return m_asToolStripMenuItem
+        menuitem.Tag = New clsTagMenuItem(strTagName, oCommand)
+        AddHandler menuitem.Click, m_dlg
+        Return menuitem
     End Function
 
     ''' <summary>

@@ -61,8 +61,8 @@ Module mMenuFactoryColumn
             Dim oTag As New clsTagMenuItem(strTagName, oCommand)
             Dim eventhandler As System.EventHandler
             eventhandler = New System.EventHandler(AddressOf CommonMenuDelegate)
-            Dim asToolStripMenuItem As New asToolStripMenuItemEx(strMenuName, oTag, strMenuText, eventhandler)
-            gfrmMain.ColumnToolStripMenuItem.DropDownItems.Add(asToolStripMenuItem)
+            Dim menuitem As New asToolStripMenuItemEx(strMenuName, oTag, strMenuText, eventhandler)
+            gfrmMain.ColumnToolStripMenuItem.DropDownItems.Add(menuitem)
         End If
     End Sub
 End Module
